@@ -15,6 +15,28 @@ Partial Public Class Einstellungen
         AddHandler Button_Speichern.Click, AddressOf Button_Speichern_Click
     End Sub
 
+    Private Sub Einstellungen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        'Gespeicherte Werte anzeigen
+        XML_Fileexists()
+        ComboBox_ComPort.SelectedItem = "Com " & XML_File("Port")
+        Textbox_Baudrate.Text = XML_File("Baudrate")
+        Textbox_Timeout.Text = XML_File("Timeout")
+        Checkbox_Autoopen.Checked = (XML_File("Autoopen") = "1")
+        CheckBox_Autorefresch.Checked = (XML_File("Autorefresh") = "1")
+        Timeinterval.Value = XML_File("Timeinterval")
+    End Sub
+
+    Private Sub Button_Speichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        'Werte in der Form zurückschreiben, in der die config.xml sie hält
+        XML_File("Port") = ComboBox_ComPort.Text.Replace("Com ", "")
+        XML_File("Baudrate") = Textbox_Baudrate.Text
+        XML_File("Timeout") = Textbox_Timeout.Text
+        XML_File("Autoopen") = If(Checkbox_Autoopen.Checked, "1", "0")
+        XML_File("Autorefresh") = If(CheckBox_Autorefresch.Checked, "1", "0")
+        XML_File("Timeinterval") = Timeinterval.Value.ToString
+        Me.Close()
+    End Sub
+
     Private Sub CheckBox_Autorefresch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Autorefresch.CheckedChanged
         If CheckBox_Autorefresch.Checked = True Then
             Timeinterval.Visible = True

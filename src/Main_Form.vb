@@ -2,6 +2,14 @@ Imports System.Threading
 
 Partial Public Class Main_Form
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        ' KreiseZeichnen reads the LED images through this field.
+        resources = New System.Resources.ResourceManager(GetType(Main_Form))
+        Rs232_Comm = New Rs232
+    End Sub
+
 #Region "Componenten"
 
     Private Sub Menu_Info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Menu_Info.Click
@@ -342,6 +350,29 @@ Partial Public Class Main_Form
         End If
     End Function
 
+
+    Private Sub XML_Config_Lesen()
+        'Einstellungen aus der config.xml lesen, die Einstellungen bei Bedarf anlegt
+        Dim Config As New Einstellungen
+        Config.XML_Fileexists()
+        Port = Config("Port")
+        Baudrate = Config("Baudrate")
+        ' An empty Databit, as in the default file, means the 8 data bits that go with
+        ' Parity_None and StopBit_1.
+        If Config("Databit") = "" Then Databit = 8 Else Databit = Config("Databit")
+        Buffersize = Config("Buffersize")
+        Timeout = Config("Timeout")
+        Autoopen = Config("Autoopen")
+        Autorefresh = Config("Autorefresh")
+        Timeinterval = Config("Timeinterval")
+        Config.Dispose()
+
+        Timer1.Interval = Timeinterval
+        Timer1.Enabled = Autorefresh
+        If Autoopen Then
+            ComPortOpen()
+        End If
+    End Sub
 
 #Region "Comport Sub und Funktionen"
 
