@@ -62,9 +62,17 @@ Partial Public Class Main_Form
     End Sub
 
     Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseMove
+        'Fenster mit gedrückter linker Maustaste verschieben
+        If e.Button = MouseButtons.Left Then
+            Me.Location = New Point(Me.Left + e.X - m_Location.X, Me.Top + e.Y - m_Location.Y)
+        End If
     End Sub
 
     Private Sub panel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseDown
+        'Greifpunkt auf dem Panel merken
+        If e.Button = MouseButtons.Left Then
+            m_Location = New Point(e.X, e.Y)
+        End If
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
