@@ -13,7 +13,8 @@ Module Program
         For Each type As Type In GetType(Program).Assembly.GetTypes()
             If Not type.Name.EndsWith("Tests") Then Continue For
             For Each test As MethodInfo In type.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
-                Directory.SetCurrentDirectory(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName)
+                Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+                Directory.SetCurrentDirectory(folder)
                 Try
                     test.Invoke(Nothing, Nothing)
                     passed += 1
@@ -25,6 +26,7 @@ Module Program
                     For Each form As Form In Application.OpenForms.Cast(Of Form).ToArray()
                         form.Dispose()
                     Next
+                    Directory.Delete(folder, True)
                 End Try
             Next
         Next
@@ -105,6 +107,8 @@ Class Station
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Station.exe")
         Dim start As New ProcessStartInfo("socat", "pty,link=COM1,raw,echo=0 ""EXEC:mono " & exe & " " & setting & """")
         start.UseShellExecute = False
+        ' Both redirected, so that no socat left behind holds this program's output open.
+        start.RedirectStandardOutput = True
         start.RedirectStandardError = True
         Socat = Process.Start(start)
         AddHandler Socat.ErrorDataReceived, Sub(sender, e)
