@@ -1,5 +1,3 @@
-Imports System.IO
-
 ' The jobs of the main window, each through Main_Form as Main builds it, against the station
 ' stand-in where the station takes part.
 Module MainFormTests
