@@ -221,11 +221,11 @@ Partial Public Class Main_Form
             If ((Current_GT_Setting And CInt(2 ^ 15)) / CInt(2 ^ 4)) <> 0 Then
                 Display.BackColor = Color.Transparent
                 Display.Text = ""
-                switchRelais = CInt(2 ^ 15)
+                switchRelais = CInt((2 ^ 15) * -1)
             Else
                 Display.BackColor = Color.DarkSeaGreen
                 Display.Text = "Display OFF"
-                switchRelais = CInt((2 ^ 15) * -1)
+                switchRelais = CInt(2 ^ 15)
             End If
             'Relaisschaltwerte zum Configstring rechnen
             Current_GT_Setting = Current_GT_Setting + switchRelais

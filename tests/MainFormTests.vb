@@ -114,7 +114,7 @@ Module MainFormTests
             CheckEqual("Display OFF", form.Display.Text, "display")
             Raise(form.Display, "Click", EventArgs.Empty)
             CheckEqual("", form.Display.Text, "display")
-            station.Expect("got GET", "sent GT0000042", "got GP", "sent GP0000042", "got ST-032726", "got ST0000042")
+            station.Expect("got GET", "sent GT0000042", "got GP", "sent GP0000042", "got ST0032810", "got ST0000042")
         End Using
     End Sub
 
