@@ -473,12 +473,14 @@ Partial Public Class Main_Form
         'um die Variable zu bekommen
         If Recievestring.StartsWith("GT") Then
             Recievestring = Recievestring.Remove(0, 2)
-            ' Text after "GT" that is not a whole number throws here. For example, "GT1234" gives
-            ' 1234.
-            Current_GT_Setting = CType(Recievestring, Integer)
-            ' A zero setting asks the controller for GET again.
-            If Current_GT_Setting = 0 Then
+            ' Without a value after "GT" the controller is asked for GET again; a setting of 0 is
+            ' a value like any other.
+            If Recievestring = "" Then
                 ComPort_Writestring("GET")
+            Else
+                ' Text after "GT" that is not a whole number throws here. For example, "GT1234"
+                ' gives 1234.
+                Current_GT_Setting = CType(Recievestring, Integer)
             End If
         End If
 
@@ -489,11 +491,12 @@ Partial Public Class Main_Form
             Recievestring = Recievestring.Remove(0, 2)
             'Textbox aktualisieren
             Me.TextBox2.Text = Recievestring
-            ' A zero value asks for GP again. The display and the LEDs are then redrawn from the
-            ' received bits.
-            Current_GP_Setting = CType(Recievestring, Integer)
-            If Current_GP_Setting = 0 Then
+            ' Without a value the controller is asked for GP again. The display and the LEDs are
+            ' then redrawn from the received bits.
+            If Recievestring = "" Then
                 ComPort_Writestring("GP")
+            Else
+                Current_GP_Setting = CType(Recievestring, Integer)
             End If
             'Display zeichnen
             Display_zeichnen()

@@ -80,6 +80,16 @@ Module MainFormTests
         End Using
     End Sub
 
+    Public Sub Aktualisieren_WithSettingZero_AsksOnlyOnce()
+        Using station As New Station(0)
+            Dim form As Main_Form = ShowMainForm()
+            form.Aktualisieren_Button.PerformClick()
+            Check(WaitFor(Function() form.TextBox2.Text = "0000000"), "text box: " & form.TextBox2.Text)
+            Raise(Led(form, 1), "Click", EventArgs.Empty)
+            station.Expect("got GET", "sent GT0000000", "got GP", "sent GP0000000", "got ST0000001")
+        End Using
+    End Sub
+
     Public Sub Senden_SendsTheNumberAndRefreshes()
         Using station As New Station(1)
             Dim form As Main_Form = ShowMainForm()
