@@ -64,7 +64,7 @@ Partial Public Class Einstellungen
         'Button_Abbrechen
         '
         Me.Button_Abbrechen.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Button_Abbrechen.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Button_Abbrechen.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Button_Abbrechen.Location = New System.Drawing.Point(152, 272)
         Me.Button_Abbrechen.Name = "Button_Abbrechen"
         Me.Button_Abbrechen.TabIndex = 0

@@ -64,17 +64,17 @@ Partial Public Class Einstellungen
             ' The read stream opened by ReadXMLfile allows write sharing and this stream allows
             ' read sharing, so both can be open at once; tightening either share mode makes the
             ' second open fail.
-            Dim fs As New FileStream(filename, FileMode.Open, FileAccess.Write, FileShare.Read)
-            Dim XmlDoc As New XmlDocument()
-            XmlDoc.LoadXml(ReadXMLfile)
-            Dim xm As XmlElement
-            xm = XmlDoc.DocumentElement
-            xm.SetAttribute(XMLName, Value)
-            ' FileMode.Open does not truncate, so without this a shorter document would leave old
-            ' bytes at the end of the file.
-            fs.SetLength(0)
-            XmlDoc.Save(fs)
-            fs.Close()
+            Using fs As New FileStream(filename, FileMode.Open, FileAccess.Write, FileShare.Read)
+                Dim XmlDoc As New XmlDocument()
+                XmlDoc.LoadXml(ReadXMLfile)
+                Dim xm As XmlElement
+                xm = XmlDoc.DocumentElement
+                xm.SetAttribute(XMLName, Value)
+                ' FileMode.Open does not truncate, so without this a shorter document would leave old
+                ' bytes at the end of the file.
+                fs.SetLength(0)
+                XmlDoc.Save(fs)
+            End Using
         End Set
     End Property
 
@@ -106,9 +106,9 @@ Partial Public Class Einstellungen
     End Function
     Public Function ReadXMLfile()
         Dim XmlDoc As New XmlDocument()
-        Dim xs As New FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.Write)
-        XmlDoc.Load(xs)
-        xs.Close()
+        Using xs As New FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.Write)
+            XmlDoc.Load(xs)
+        End Using
         Return XmlDoc.InnerXml
     End Function
     ''' <summary>
