@@ -86,10 +86,10 @@ Partial Public Class Main_Form
 
     Private Sub Senden_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Senden_Button.Click
         'Textbox an Comport übergeben
-        Dim Textbox_wert As Short
-        ' Text that is not a whole number within the Short range throws here before anything is
+        Dim Textbox_wert As Integer
+        ' Text that is not a whole number within the Integer range throws here before anything is
         ' sent.
-        Textbox_wert = CType(Me.TextBox2.Text.ToString, Short)
+        Textbox_wert = CType(Me.TextBox2.Text.ToString, Integer)
         ' For example, "42" is sent as "ST0000042".
         ComPort_Writestring("ST" & Textbox_wert.ToString("0000000"))
         ' This blocks the UI thread for half a second between the ST command and the GET/GP

@@ -93,11 +93,12 @@ Module MainFormTests
     Public Sub Senden_SendsTheNumberAndRefreshes()
         Using station As New Station(1)
             Dim form As Main_Form = ShowMainForm()
-            form.TextBox2.Text = "42"
+            ' Bit 15 set, as a display click or LED 16 leaves it, so the number is beyond a Short.
+            form.TextBox2.Text = "32810"
             form.Senden_Button.PerformClick()
-            station.Expect("got ST0000042", "got GET", "sent GT0000042", "got GP", "sent GP0000042")
-            Check(WaitFor(Function() form.TextBox2.Text = "0000042"), "text box: " & form.TextBox2.Text)
-            CheckLeds(form, 42)
+            station.Expect("got ST0032810", "got GET", "sent GT0032810", "got GP", "sent GP0032810")
+            Check(WaitFor(Function() form.TextBox2.Text = "0032810"), "text box: " & form.TextBox2.Text)
+            CheckLeds(form, 32810)
         End Using
     End Sub
 
