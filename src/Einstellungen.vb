@@ -60,7 +60,6 @@ Partial Public Class Einstellungen
         End Get
 
         Set(ByVal Value)
-            Dim textEncoding As New UnicodeEncoding
             ' The read stream opened by ReadXMLfile allows write sharing and this stream allows
             ' read sharing, so both can be open at once; tightening either share mode makes the
             ' second open fail.

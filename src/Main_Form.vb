@@ -185,8 +185,7 @@ Partial Public Class Main_Form
             ' Kreis_Click reads the LED number back from Tag.
             AddHandler tmpPictureBox.Click, AddressOf Kreis_Click
             tmpPictureBox.Tag = Count
-            Dim CollTest As Control.ControlCollection = Me.Panel1.Controls
-            CollTest.Add(tmpPictureBox)
+            Me.Panel1.Controls.Add(tmpPictureBox)
         End If
     End Function
 
@@ -195,8 +194,6 @@ Partial Public Class Main_Form
         Dim currentImage As Object
         Dim setNew As Boolean
         Dim switchRelais As Integer
-        Dim PanelControls As Control.ControlCollection = Me.Panel1.Controls
-        Dim Activ_Control As Control = sender
 
         'Grafiken zuweisen
         Dim s_Kreis_8 As Image = CType(Me.resources.GetObject("s_Kreis_8.BackgroundImage"), System.Drawing.Image)
