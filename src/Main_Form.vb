@@ -89,7 +89,7 @@ Partial Public Class Main_Form
         Dim Textbox_wert As Integer
         ' Text that is not a whole number within the Integer range throws here before anything is
         ' sent.
-        Textbox_wert = CType(Me.TextBox2.Text.ToString, Integer)
+        Textbox_wert = CType(Me.TextBox2.Text, Integer)
         ' For example, "42" is sent as "ST0000042".
         ComPort_Writestring("ST" & Textbox_wert.ToString("0000000"))
         ' This blocks the UI thread for half a second between the ST command and the GET/GP
@@ -168,7 +168,7 @@ Partial Public Class Main_Form
 
             For Each tmpControl As Control In Me.Panel1.Controls
                 'Namen des Labes aus dem Panel suchen
-                If tmpControl.Name.ToString = Count.ToString Then
+                If tmpControl.Name = Count.ToString Then
                     'Bild ändern
                     tmpControl.BackgroundImage = CType(Box_image, System.Drawing.Image)
                     Exit Function

@@ -155,7 +155,7 @@ Module MainFormTests
         Dim about As frm_About = Nothing
         OnNextForm(Sub(box)
                        about = TryCast(box, frm_About)
-                       CType(box, frm_About).Button_OK.PerformClick()
+                       about.Button_OK.PerformClick()
                    End Sub)
         form.Menu_Info.PerformClick()
         Check(about IsNot Nothing, "frm_About shown")
